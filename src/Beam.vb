@@ -299,7 +299,7 @@ Public Class Beam
     End Sub
 
     ' Store the beam data in the shape's dynamic object component
-    Private Sub SetBeamData(ByVal objShape As Object)
+    Friend Sub SetBeamData(ByVal objShape As Object)
         Dim objUtils As New ICAOCommon.UnitUtils
         Dim objVariable As Object
 

@@ -613,6 +613,84 @@ Module BeamMod
         End Select
     End Sub
     
+    '--- Create the beam chosen in the dialog
+    Public Sub CreateBeam(ByRef objStandard As ICAOStandard.BeamStandards)
+        ' Adds a new beam group to objDropParent's history at the drop position, builds its element
+        ' shapes from the selected designation (table values in inches) and stores its beam data.
+        ' The length comes from the dialog's length field, in metres.
+        Dim objSceneUtils As New ICAOCommon.SceneUtils
+        Dim objBeam As New Beam
+        Dim objShape As Object
+        Dim objNumber As System.Text.RegularExpressions.Match
+        Dim i As Integer
+        Dim dblLength As Double = objUIForm.GetFieldValue(FIELD_LENGTH)
+        Dim dblH1 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeH1)
+        Dim dblH2 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeH2)
+        Dim dblB As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeB)
+        Dim dblT2 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeT2)
+        Dim dblT3 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeT3)
+        Dim dblX As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeX)
+        Dim dblY As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeY)
+        Dim dblT1 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeT1)
+        Dim dblX2 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeX2)
+        Dim dblLineB As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeLineB)
+        Dim dblR As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeR)
+        Dim dblR2 As Double = objStandard.GetDimension(ICAOStandard.BeamStandards.BeamDimensionTypes.eyeR2)
+
+        objShape = objSceneUtils.GetShapeHistory(objDropParent).Shapes(IronCADCOMInterop.EyeShapeTypes.eyeShapeBuilt).Add
+        cDropPosition.Shape = objShape
+        cDropPosition.SetAnchorPosition
+        cDropPosition.SetShapePosition
+
+        ' The main member takes H1 to T3 and R; a second member takes X to LineB and R2, or X, Y
+        ' and T1 for an angle.
+        Select Case objStandard.BeamType
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeW, ICAOStandard.BeamStandards.BeamTypes.eyeHP
+                CreateWMHPShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeS
+                CreateSShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeChannel
+                CreateChannel(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboWShape
+                CreateComboWShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblR, dblX, dblY, dblT1, dblX2, dblLineB, dblR2)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboSShape
+                CreateComboSShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR, dblX, dblY, dblT1, dblX2, dblLineB, dblR2)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboTwoChannels
+                CreateComboTwoChannels(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR, dblX, dblY, dblT1, dblX2, dblLineB, dblR2)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboChannelAngleL
+                CreateComboAngleChannelLong(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR, dblX, dblY, dblT1, dblR2)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboChannelAngleS
+                CreateComboAngleChannelShort(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR, dblX, dblY, dblT1, dblR2)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeWT
+                CreateWMTeeShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeST
+                CreateSTeeShape(objShape, objStandard, dblLength, dblH1, dblH2, dblB, dblT2, dblT3, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeL
+                CreateAngle(objShape, objStandard, dblLength, dblX, dblY, dblT1, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLEqual, ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLLongLeg, ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLShortLeg
+                CreateDoubleAngle(objShape, objStandard, dblLength, dblX, dblY, dblT1, dblR)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyePipe
+                CreatePipe(objShape, objStandard, dblLength, dblX, dblY, dblT1)
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeSquareTubing, ICAOStandard.BeamStandards.BeamTypes.eyeRectangularTubing
+                CreateTubing(objShape, objStandard, dblLength, dblX, dblY, dblT1)
+        End Select
+
+        SetBehavior(objShape, objBeam.ClassID)
+
+        ' The designation numbers are read back from the text, in the order MakeDesignationString
+        ' writes them.
+        objBeam.BeamType = objStandard.BeamType
+        objBeam.ShapeType = objStandard.ShapeType
+        i = 1
+        For Each objNumber In System.Text.RegularExpressions.Regex.Matches(objStandard.DesignationString, "\d*\.?\d+")
+            objBeam.Designation(i) = Val(objNumber.Value)
+            i = i + 1
+        Next objNumber
+        objBeam.SetBeamData(objShape)
+
+        objPage.Update()
+    End Sub
+    
     '--- Create WMHP Shape
     Public Sub CreateWMHPShape(ByRef objParent As Object, _
                                ByRef objStandard As ICAOStandard.BeamStandards, _
