@@ -177,14 +177,14 @@ Friend Class UIForm
 
 
         ' From here on, a failing call is skipped and the following statements still run.
-        ' Err.Number is checked only once, straight after Validate.
+        ' Err.Number is checked only once, straight after ValidateChildren.
         On Error Resume Next
 
-        ' Validate raises txtLength_Validating, so the length expression is evaluated before
-        ' FieldValue(1) is read below.
-        Me.Validate()
+        ' ValidateChildren raises txtLength_Validating, so the length expression is evaluated before
+        ' FieldValue(1) is read below. It returns False when the length is refused.
+        Dim bValid As Boolean = Me.ValidateChildren()
 
-        If Err.Number = 0 Then
+        If bValid And Err.Number = 0 Then
 
             If EditingBeam Then
 
@@ -211,9 +211,8 @@ Friend Class UIForm
                         ' the geometry.
                         objCustomProperty = objShape02.Components(EyeShapeComponentTypes.eyeCustomPropertyComponent).Item(1)
 
-                        ' The length is passed through ConvertUnits with centimeter and meter
-                        ' units before it is stored in the custom variable.
-                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(1), ICAOCommon.UnitUtils.ICUnit.icCentimeter, ICAOCommon.UnitUtils.ICUnit.icMeter)
+                        ' The length field and the custom variable both hold metres.
+                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(1), ICAOCommon.UnitUtils.ICUnit.icMeter, ICAOCommon.UnitUtils.ICUnit.icMeter)
 
                         objCustomProperty.Variable(EyeSolidComponentVariables.eyeCustomVariable1).Value = fltOut
                         objShape02.Update()
@@ -1023,6 +1022,8 @@ Friend Class UIForm
     Private Sub txtLength_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim bCancel As Boolean
+        ' The form may be validated again after it closed and dropped the server.
+        If m_cExpressionServer Is Nothing Then Return
         m_cExpressionServer.EvaluateField(1, bCancel, False)
         Cancel = Not bCancel
         eventArgs.Cancel = Cancel

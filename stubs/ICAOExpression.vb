@@ -12,7 +12,7 @@ Namespace ICAOExpression
             Public Box As TextBox
             Public Name As String
             Public Value As Double
-            ' The text the value was evaluated from.
+            ' The text last typed or set.
             Public Expression As String
         End Class
 
@@ -47,7 +47,7 @@ Namespace ICAOExpression
             End Set
         End Property
 
-        ' Editing starts from the expression the value came from.
+        ' Editing starts from the text last typed, where the box shows the value.
         Public Sub OnFieldGotFocus(ByVal UserID As Integer)
             m_fields(UserID).Box.Text = m_fields(UserID).Expression
         End Sub
@@ -66,6 +66,7 @@ Namespace ICAOExpression
 
             bAccepted = True
             If Not Enabled Then Return
+            objField.Expression = strExpression
 
             If NameIn(objField.Name, strExpression) Then
                 bAccepted = False
