@@ -61,15 +61,13 @@ Namespace IronCADCOMInterop
 
     Public Class EyePage
         Public ReadOnly Application As EyeApplication
-        ' How often the page was redrawn.
-        Public Updates As Integer
 
         Public Sub New(ByVal objApplication As EyeApplication)
             Application = objApplication
         End Sub
 
+        ' The stand-in has no view to redraw.
         Public Sub Update()
-            Updates += 1
         End Sub
     End Class
 
