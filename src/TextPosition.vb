@@ -645,9 +645,9 @@ Friend Class TextPosition
         mx = XPos
         my = YPos
 
-        ' The width is measured with the picture box's font rather than the font argument, so both
-        ' justification offsets below follow that font's metrics whatever font is passed in.
-        size = gr.MeasureString(strTemp, BeamMod.objUIForm.PictureBox.Font)
+        ' The width is measured with the font the text is drawn in, so both justification offsets
+        ' below follow that font's metrics.
+        size = gr.MeasureString(strTemp, font)
         ' iJustify is an Object compared late-bound. 1 centres the text and 2 right-aligns it. 0,
         ' the default, and any other value leave it left-aligned with its left edge at XPos.
         If iJustify = 1 Then

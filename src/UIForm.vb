@@ -282,7 +282,7 @@ Friend Class UIForm
 
         Dim objBrush As System.Drawing.SolidBrush
         Dim objGraphics As System.Drawing.Graphics
-        Dim objBitmap As System.Drawing.Image
+        Dim objBitmap, objOldBitmap As System.Drawing.Image
 
         ' Skipped while the designer is filling the combo box, because objStandard and cPosition
         ' do not exist yet.
@@ -306,12 +306,14 @@ Friend Class UIForm
             DrawDynamicText(objGraphics, objBrush, objUIForm.PictureBox.Font, cPosition, objStandard)
 
             ' Assign the bitmap - free up the resources, remove the old image
+            objOldBitmap = PictureBox.Image
             PictureBox.Image = objBitmap
 
-            ' The brush and graphics are released here. The bitmap is not, because PictureBox now
-            ' displays it.
+            ' The brush, graphics and previous bitmap are released here. The new bitmap is not,
+            ' because PictureBox now displays it.
             objBrush.Dispose()
             objGraphics.Dispose()
+            If objOldBitmap IsNot Nothing Then objOldBitmap.Dispose()
 
         End If
 

@@ -48,10 +48,12 @@ Public Class DialogTests
                               Assert.Equal(Enumerable.Range(1, objStandard.Designations).Select(Function(i) objStandard.Designation(i)), f.cboDesignation.Items.Cast(Of String)())
                               Assert.Equal(0, f.cboDesignation.SelectedIndex)
                               Assert.Equal(If(intType = 16, Resources.IDS_DG_LBL_NOMINALDIAMETER_CAPTION, If(intType >= 17, Resources.IDS_DB_LBL_NOMINALSIZE_CAPTION, Resources.IDS_DG_LBL_DESIGNATION_CAPTION)), f.lblDesignation.Text)
-                              Dim objFirst = CType(f.PictureBox.Image, Bitmap)
+                              ' A copy, since the preview releases the picture it replaces.
+                              Dim objShown = f.PictureBox.Image
+                              Dim objFirst As New Bitmap(objShown)
                               Assert.All(Places(intType), Sub(p) Assert.True(Label(objFirst, p).Any(Function(c) c.B > 160 AndAlso c.R < 128), $"family {intType}: no label at {p}"))
                               f.cboDesignation.SelectedIndex = 1
-                              Assert.NotSame(objFirst, f.PictureBox.Image)
+                              Assert.NotSame(objShown, f.PictureBox.Image)
                               Dim objSecond = CType(f.PictureBox.Image, Bitmap)
                               Assert.Contains(Places(intType), Function(p) Not Label(objFirst, p).SequenceEqual(Label(objSecond, p)))
                           Next
