@@ -145,7 +145,7 @@ Public Class Beam
         ' Only W/M shapes, channels, W/M tees and pipe have specific subtypes, and only pipe has a
         ' third. A shape type with no matching option leaves the subtype buttons as they are.
         Select Case intBeamType
-            Case ICAOStandard.BeamStandards.BeamTypes.WMShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeW
                 objUIForm.optWMShapes.Checked = True
                 Select Case intShapeType
                     Case 1
@@ -153,11 +153,11 @@ Public Class Beam
                     Case 2
                         objUIForm.optSpecificType2.Checked = True
                 End Select
-            Case ICAOStandard.BeamStandards.BeamTypes.SShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeS
                 objUIForm.optSShapes.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.HPShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeHP
                 objUIForm.optHPShapes.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.Channels
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeChannel
                 objUIForm.optChannels.Checked = True
                 Select Case intShapeType
                     Case 1
@@ -165,17 +165,17 @@ Public Class Beam
                     Case 2
                         objUIForm.optSpecificType2.Checked = True
                 End Select
-            Case ICAOStandard.BeamStandards.BeamTypes.W_M_SComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboWShape
                 objUIForm.optComboWShapes.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.S_SComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboSShape
                 objUIForm.optComboSShapes.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.TwoChannelsComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboTwoChannels
                 objUIForm.optComboTwoChannels.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.AngleChannelComboLongLeg
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboChannelAngleL
                 objUIForm.optComboAngleChannelLong.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.AngleChannelComboShortLeg
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeComboChannelAngleS
                 objUIForm.optComboAngleChannelShort.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.WMTees
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeWT
                 objUIForm.optWMTees.Checked = True
                 Select Case intShapeType
                     Case 1
@@ -183,17 +183,17 @@ Public Class Beam
                     Case 2
                         objUIForm.optSpecificType2.Checked = True
                 End Select
-            Case ICAOStandard.BeamStandards.BeamTypes.STees
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeST
                 objUIForm.optSTees.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.Angles
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeL
                 objUIForm.optAngles.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.DoubleAnglesEqualLegsComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLEqual
                 objUIForm.optDoubleAnglesEqual.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.DoubleAnglesLongLegsComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLLongLeg
                 objUIForm.optDoubleAnglesLong.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.DoubleAnglesShortLegsComboShapes
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeDoubleLShortLeg
                 objUIForm.optDoubleAnglesShort.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.Pipe
+            Case ICAOStandard.BeamStandards.BeamTypes.eyePipe
                 objUIForm.optPipe.Checked = True
                 Select Case intShapeType
                     Case 1
@@ -203,9 +203,9 @@ Public Class Beam
                     Case 3
                         objUIForm.optSpecificType3.Checked = True
                 End Select
-            Case ICAOStandard.BeamStandards.BeamTypes.SquareTube
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeSquareTubing
                 objUIForm.optSquareTubing.Checked = True
-            Case ICAOStandard.BeamStandards.BeamTypes.RectangularTube
+            Case ICAOStandard.BeamStandards.BeamTypes.eyeRectangularTubing
                 objUIForm.optRectangularTubing.Checked = True
         End Select
 

@@ -13,9 +13,9 @@ Friend Class TextPosition
     ' Initialize all variables
     '-----------------------------------------------------
     Public Sub New()
-        ' AspectRatio has no Length case in XPos or YPos. Until BeamDimensionType is set, both
+        ' eyeW has no Length case in XPos or YPos. Until BeamDimensionType is set, both
         ' positions are therefore 0 and DrawText draws at the top-left corner.
-        m_lngBeamType = BeamTypes.AspectRatio
+        m_lngBeamType = BeamTypes.eyeW
         m_lngBeamDimension = BeamDimensionTypes.Length
         m_dblValue = 0#
     End Sub
@@ -72,281 +72,279 @@ Friend Class TextPosition
             ' here needs a matching entry in YPos, or it gets a real X with Y = 0.
             Select Case m_lngBeamType
 
-                Case Is = BeamTypes.AspectRatio
+                Case Is = BeamTypes.eyeW
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 100
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 61
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 37
 
                     End Select
 
-                ' This is the AspectRatio table plus a Width label at (37, 108), which shares its
-                ' X with Slope.
-                Case Is = BeamTypes.CoincidenceAngle
+                ' This is the eyeW table plus a T3 label at (37, 108), which shares its X with T2.
+                Case Is = BeamTypes.eyeS
 
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 100
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 61
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 37
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 37
 
                     End Select
 
-                ' These values are identical to AspectRatio, so changing one table does not update
-                ' the other.
-                Case Is = BeamTypes.Curve
+                ' These values are identical to eyeW, so changing one table does not update the
+                ' other.
+                Case Is = BeamTypes.eyeHP
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 100
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 61
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 37
 
                     End Select
 
-                Case Is = BeamTypes.DistanceTwoPoints
+                Case Is = BeamTypes.eyeChannel
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 86
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 58
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 34
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 37
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 37
 
                     End Select
 
-                ' There is no Width case here, so Width on this type returns X = 0 and Y = 0.
-                Case Is = BeamTypes.DistanceTwoSections
+                ' There is no T3 case here, so T3 on this type returns X = 0 and Y = 0.
+                Case Is = BeamTypes.eyeComboWShape
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 97
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 44
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 81
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 44
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 68
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 16
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             XPos = 30
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             XPos = 27
 
                     End Select
-                ' This table matches DistanceTwoSections except for the extra Width entry at (0,
-                ' 111). DistanceYProjectLine repeats it and differs only in the Height X, which is
-                ' 72 instead of 44.
-                Case Is = BeamTypes.DistanceXProjectLine
+                ' This table matches eyeComboWShape except for the extra T3 entry at (0, 111).
+                ' eyeComboTwoChannels repeats it and differs only in the B X, which is 72 instead
+                ' of 44.
+                Case Is = BeamTypes.eyeComboSShape
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 97
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 44
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 81
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 0
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 44
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 68
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 16
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             XPos = 30
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             XPos = 27
 
                     End Select
-                Case Is = BeamTypes.DistanceYProjectLine
+                Case Is = BeamTypes.eyeComboTwoChannels
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 97
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 72
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 81
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 0
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 44
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 68
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 16
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             XPos = 30
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             XPos = 27
 
                     End Select
 
-                Case Is = BeamTypes.LengthArc
+                Case Is = BeamTypes.eyeComboChannelAngleL
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 96
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 3
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 62
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 70
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 70
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 13
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 17
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 2
                     End Select
-                Case Is = BeamTypes.Parallelogram
+                Case Is = BeamTypes.eyeComboChannelAngleS
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 96
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 33
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 10
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 15
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 103
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 15
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 37
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 25
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             XPos = 40
                     End Select
-                ' Spline and Polyline share their Partial and Azimuth positions with AspectRatio
-                ' but place Height and Slope near the top of the diagram, with Y from 6 to 36.
-                ' Polyline adds Width at (82, 35).
-                Case Is = BeamTypes.Spline
+                ' eyeWT and eyeST share their H1 and H2 positions with eyeW but place B and T2 near
+                ' the top of the diagram, with Y from 6 to 36. eyeST adds T3 at (82, 35).
+                Case Is = BeamTypes.eyeWT
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 100
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 61
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 30
                     End Select
-                Case Is = BeamTypes.Polyline
+                Case Is = BeamTypes.eyeST
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             XPos = 0
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             XPos = 100
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             XPos = 61
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             XPos = 30
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             XPos = 82
                     End Select
-                ' Only cotan, Optical and Beta are placed for this and the following shape types.
+                ' Only X, Y and T1 are placed for this and the following shape types.
                 ' Other dimensions fall through to 0.
-                Case Is = BeamTypes.Reference
+                Case Is = BeamTypes.eyeL
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             ' A negative X is deliberate here, since DrawString accepts it, and it
                             ' starts the label just left of the drawing's origin. The same applies
-                            ' to TwoPoints and Triangle below, which use -2.
+                            ' to eyeSquareTubing and eyeRectangularTubing below, which use -2.
                             XPos = -1
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 55
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 60
                     End Select
-                Case Is = BeamTypes.Sector
+                Case Is = BeamTypes.eyeDoubleLEqual
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 4
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 25
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 102
 
                     End Select
-                Case Is = BeamTypes.SectorPoint
+                Case Is = BeamTypes.eyeDoubleLLongLeg
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 4
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 25
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 102
 
                     End Select
-                Case Is = BeamTypes.SegmentArc
+                Case Is = BeamTypes.eyeDoubleLShortLeg
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 18
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 25
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 102
 
                     End Select
-                Case Is = BeamTypes.SegmentCircle
+                Case Is = BeamTypes.eyePipe
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = 49
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 49
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 77
 
                     End Select
-                Case Is = BeamTypes.TwoPoints
+                Case Is = BeamTypes.eyeSquareTubing
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = -2
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 63
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 70
 
                     End Select
-                Case Is = BeamTypes.Triangle
+                Case Is = BeamTypes.eyeRectangularTubing
 
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             XPos = -2
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             XPos = 52
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             XPos = 70
 
                     End Select
@@ -362,263 +360,263 @@ Friend Class TextPosition
             ' label on the top edge.
             Select Case m_lngBeamType
 
-                Case Is = BeamTypes.AspectRatio
+                Case Is = BeamTypes.eyeW
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 136
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 2
 
                     End Select
 
-                Case Is = BeamTypes.CoincidenceAngle
+                Case Is = BeamTypes.eyeS
 
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 136
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 2
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 108
 
                     End Select
-                Case Is = BeamTypes.Curve
+                Case Is = BeamTypes.eyeHP
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 136
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 2
 
                     End Select
 
-                Case Is = BeamTypes.DistanceTwoPoints
+                Case Is = BeamTypes.eyeChannel
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 143
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 2
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 108
 
                     End Select
 
-                Case Is = BeamTypes.DistanceTwoSections
+                Case Is = BeamTypes.eyeComboWShape
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 83
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 104
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 143
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 107
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 14
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             YPos = 68
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             YPos = 83
 
                     End Select
-                Case Is = BeamTypes.DistanceXProjectLine
+                Case Is = BeamTypes.eyeComboSShape
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 83
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 97
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 143
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 107
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 111
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 14
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             YPos = 68
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             YPos = 83
 
                     End Select
-                Case Is = BeamTypes.DistanceYProjectLine
+                Case Is = BeamTypes.eyeComboTwoChannels
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 83
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 97
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 143
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 107
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 111
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 14
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 3
-                        Case Is = BeamDimensionTypes.Westing
+                        Case Is = BeamDimensionTypes.eyeX2
                             YPos = 68
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             YPos = 83
 
                     End Select
 
-                Case Is = BeamTypes.LengthArc
+                Case Is = BeamTypes.eyeComboChannelAngleL
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 64
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 48
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 138
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 27
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 102
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 79
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 145
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 129
                     End Select
-                Case Is = BeamTypes.Parallelogram
+                Case Is = BeamTypes.eyeComboChannelAngleS
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 65
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 49
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 0
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 28
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 144
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 69
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 102
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 87
-                        Case Is = BeamDimensionTypes.Direct
+                        Case Is = BeamDimensionTypes.eyeLineB
                             YPos = 137
                     End Select
-                Case Is = BeamTypes.Spline
+                Case Is = BeamTypes.eyeWT
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 6
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 36
 
                     End Select
-                Case Is = BeamTypes.Polyline
+                Case Is = BeamTypes.eyeST
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.Partial
+                        Case Is = BeamDimensionTypes.eyeH1
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Azimuth
+                        Case Is = BeamDimensionTypes.eyeH2
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Height
+                        Case Is = BeamDimensionTypes.eyeB
                             YPos = 6
-                        Case Is = BeamDimensionTypes.Slope
+                        Case Is = BeamDimensionTypes.eyeT2
                             YPos = 35
-                        Case Is = BeamDimensionTypes.Width
+                        Case Is = BeamDimensionTypes.eyeT3
                             YPos = 35
 
                     End Select
-                Case Is = BeamTypes.Reference
+                Case Is = BeamTypes.eyeL
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 137
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 7
                     End Select
-                ' Sector and SectorPoint share X values and differ only in the cotan Y, which is
-                ' 77 here and 88 for SectorPoint.
-                Case Is = BeamTypes.Sector
+                ' eyeDoubleLEqual and eyeDoubleLLongLeg share X values and differ only in the X
+                ' label's Y, which is 77 here and 88 for eyeDoubleLLongLeg.
+                Case Is = BeamTypes.eyeDoubleLEqual
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 77
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 43
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 71
                     End Select
-                Case Is = BeamTypes.SectorPoint
+                Case Is = BeamTypes.eyeDoubleLLongLeg
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 88
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 43
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 71
                     End Select
-                Case Is = BeamTypes.SegmentArc
+                Case Is = BeamTypes.eyeDoubleLShortLeg
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 92
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 43
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 71
                     End Select
-                Case Is = BeamTypes.SegmentCircle
+                Case Is = BeamTypes.eyePipe
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 6
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 73
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 140
                     End Select
-                Case Is = BeamTypes.TwoPoints
+                Case Is = BeamTypes.eyeSquareTubing
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 130
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 8
 
                     End Select
-                Case Is = BeamTypes.Triangle
+                Case Is = BeamTypes.eyeRectangularTubing
                     Select Case m_lngBeamDimension
-                        Case Is = BeamDimensionTypes.cotan
+                        Case Is = BeamDimensionTypes.eyeX
                             YPos = 71
-                        Case Is = BeamDimensionTypes.Optical
+                        Case Is = BeamDimensionTypes.eyeY
                             YPos = 130
-                        Case Is = BeamDimensionTypes.Beta
+                        Case Is = BeamDimensionTypes.eyeT1
                             YPos = 8
 
                     End Select

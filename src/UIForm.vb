@@ -462,7 +462,7 @@ Friend Class UIForm
             optSpecificType2.text = My.Resources.IDS_DG_OPT_WMSHAPES_MSHAPES_CAPTION
 
             m_imageNumber = 0
-            cPosition.BeamType = BeamStandards.BeamTypes.icW_M_HP_Shapes
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeW
             objStandard.BeamType = 1
             ' All three subtypes are cleared before subtype 1 is checked. This way the Checked =
             ' True below always raises CheckedChanged, even if subtype 1 was already checked for
@@ -493,7 +493,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 1
-            cPosition.BeamType = BeamStandards.BeamTypes.icS_Shapes
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeS
             objStandard.BeamType = 2
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -516,7 +516,7 @@ Friend Class UIForm
             ' HP shapes use the same picture as W and M shapes (ImageList index 0). They differ
             ' only in BeamType and cPosition.BeamType.
             m_imageNumber = 0
-            cPosition.BeamType = BeamStandards.BeamTypes.icHP_Shapes
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeHP
             objStandard.BeamType = 3
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -536,7 +536,7 @@ Friend Class UIForm
             optSpecificType1.text = My.Resources.IDS_DG_OPT_CHANNELS_AMERICAN_CAPTION
             optSpecificType2.text = My.Resources.IDS_DG_OPT_CHANNELS_MISC_CAPTION
             m_imageNumber = 2
-            cPosition.BeamType = BeamStandards.BeamTypes.icChannels
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeChannel
             objStandard.BeamType = 4
             optSpecificType1.Checked = False
             optSpecificType2.Checked = False
@@ -558,7 +558,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 3
-            cPosition.BeamType = BeamStandards.BeamTypes.icComboWShapesAndChannels
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeComboWShape
             objStandard.BeamType = 5
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -579,7 +579,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 4
-            cPosition.BeamType = BeamStandards.BeamTypes.icComboSShapesAndChannels
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeComboSShape
             objStandard.BeamType = 6
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -601,7 +601,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 5
-            cPosition.BeamType = BeamStandards.BeamTypes.icTwoChannels
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeComboTwoChannels
             objStandard.BeamType = 7
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -623,7 +623,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 6
-            cPosition.BeamType = BeamStandards.BeamTypes.icComboAngleChannelLong
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleL
             objStandard.BeamType = 8
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -645,7 +645,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 7
-            cPosition.BeamType = BeamStandards.BeamTypes.icComboAngleChannelShort
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleS
             objStandard.BeamType = 9
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -665,7 +665,7 @@ Friend Class UIForm
             optSpecificType1.text = My.Resources.IDS_DG_OPT_WMTEES_WSHAPES_CAPTION
             optSpecificType2.text = My.Resources.IDS_DG_OPT_WMTEES_MSHAPES_CAPTION
             m_imageNumber = 8
-            cPosition.BeamType = BeamStandards.BeamTypes.icW_M_HP_StructuralTees
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeWT
             objStandard.BeamType = 10
 
             optSpecificType1.Checked = False
@@ -689,7 +689,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 9
-            cPosition.BeamType = BeamStandards.BeamTypes.icStructuralTees
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeST
             objStandard.BeamType = 11
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -710,7 +710,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 10
-            cPosition.BeamType = BeamStandards.BeamTypes.icAngles
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeL
             objStandard.BeamType = 12
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -732,7 +732,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 11
-            cPosition.BeamType = BeamStandards.BeamTypes.icDoubleAnglesEqual
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLEqual
             objStandard.BeamType = 13
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -754,7 +754,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 12
-            cPosition.BeamType = BeamStandards.BeamTypes.icDoubleAnglesLong
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLLongLeg
             objStandard.BeamType = 14
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -776,7 +776,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 13
-            cPosition.BeamType = BeamStandards.BeamTypes.icDoubleAnglesShort
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLShortLeg
             objStandard.BeamType = 15
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -799,7 +799,7 @@ Friend Class UIForm
             optSpecificType2.text = My.Resources.IDS_DG_OPT_PIPE_DOUBLE_CAPTION
             optSpecificType3.text = My.Resources.IDS_DG_OPT_PIPE_DOUBLEEXTRA_CAPTION
             m_imageNumber = 14
-            cPosition.BeamType = BeamStandards.BeamTypes.icPipe
+            cPosition.BeamType = BeamStandards.BeamTypes.eyePipe
             objStandard.BeamType = 16
             optSpecificType1.Checked = False
             optSpecificType2.Checked = False
@@ -822,7 +822,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 15
-            cPosition.BeamType = BeamStandards.BeamTypes.icSquareStructuralTubing
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeSquareTubing
             objStandard.BeamType = 17
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
@@ -844,7 +844,7 @@ Friend Class UIForm
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
             m_imageNumber = 16
-            cPosition.BeamType = BeamStandards.BeamTypes.icRectangularStructuralTubing
+            cPosition.BeamType = BeamStandards.BeamTypes.eyeRectangularTubing
             objStandard.BeamType = 18
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()

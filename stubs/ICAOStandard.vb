@@ -6,41 +6,40 @@ Namespace ICAOStandard
 
     Public Class BeamStandards
 
-        ' One value per family, as the dialog numbers them; each file of the add-on spells them its
-        ' own way.
+        ' One value per family, as the dialog numbers them.
         Public Enum BeamTypes
-            eyeW = 1 : WMShapes = 1 : icW_M_HP_Shapes = 1 : AspectRatio = 1
-            eyeS = 2 : SShapes = 2 : icS_Shapes = 2 : CoincidenceAngle = 2
-            eyeHP = 3 : HPShapes = 3 : icHP_Shapes = 3 : Curve = 3
-            eyeChannel = 4 : Channels = 4 : icChannels = 4 : DistanceTwoPoints = 4
-            eyeComboWShape = 5 : W_M_SComboShapes = 5 : icComboWShapesAndChannels = 5 : DistanceTwoSections = 5
-            eyeComboSShape = 6 : S_SComboShapes = 6 : icComboSShapesAndChannels = 6 : DistanceXProjectLine = 6
-            eyeComboTwoChannels = 7 : TwoChannelsComboShapes = 7 : icTwoChannels = 7 : DistanceYProjectLine = 7
-            eyeComboChannelAngleL = 8 : AngleChannelComboLongLeg = 8 : icComboAngleChannelLong = 8 : LengthArc = 8
-            eyeComboChannelAngleS = 9 : AngleChannelComboShortLeg = 9 : icComboAngleChannelShort = 9 : Parallelogram = 9
-            eyeWT = 10 : WMTees = 10 : icW_M_HP_StructuralTees = 10 : Spline = 10
-            eyeST = 11 : STees = 11 : icStructuralTees = 11 : Polyline = 11
-            eyeL = 12 : Angles = 12 : icAngles = 12 : Reference = 12
-            eyeDoubleLEqual = 13 : DoubleAnglesEqualLegsComboShapes = 13 : icDoubleAnglesEqual = 13 : Sector = 13
-            eyeDoubleLLongLeg = 14 : DoubleAnglesLongLegsComboShapes = 14 : icDoubleAnglesLong = 14 : SectorPoint = 14
-            eyeDoubleLShortLeg = 15 : DoubleAnglesShortLegsComboShapes = 15 : icDoubleAnglesShort = 15 : SegmentArc = 15
-            eyePipe = 16 : Pipe = 16 : icPipe = 16 : SegmentCircle = 16
-            eyeSquareTubing = 17 : SquareTube = 17 : icSquareStructuralTubing = 17 : TwoPoints = 17
-            eyeRectangularTubing = 18 : RectangularTube = 18 : icRectangularStructuralTubing = 18 : Triangle = 18
+            eyeW = 1
+            eyeS = 2
+            eyeHP = 3
+            eyeChannel = 4
+            eyeComboWShape = 5
+            eyeComboSShape = 6
+            eyeComboTwoChannels = 7
+            eyeComboChannelAngleL = 8
+            eyeComboChannelAngleS = 9
+            eyeWT = 10
+            eyeST = 11
+            eyeL = 12
+            eyeDoubleLEqual = 13
+            eyeDoubleLLongLeg = 14
+            eyeDoubleLShortLeg = 15
+            eyePipe = 16
+            eyeSquareTubing = 17
+            eyeRectangularTubing = 18
         End Enum
 
         ' The columns of BeamStandards.txt; eyeR and eyeR2 are the fillet radii the builders need.
         Public Enum BeamDimensionTypes
-            eyeH1 = 1 : [Partial] = 1
-            eyeH2 = 2 : Azimuth = 2
-            eyeB = 3 : Height = 3
-            eyeT2 = 4 : Slope = 4
-            eyeT3 = 5 : Width = 5
-            eyeX = 6 : cotan = 6
-            eyeY = 7 : Optical = 7
-            eyeT1 = 8 : Beta = 8
-            eyeX2 = 9 : Westing = 9
-            eyeLineB = 10 : Direct = 10
+            eyeH1 = 1
+            eyeH2 = 2
+            eyeB = 3
+            eyeT2 = 4
+            eyeT3 = 5
+            eyeX = 6
+            eyeY = 7
+            eyeT1 = 8
+            eyeX2 = 9
+            eyeLineB = 10
             Length = 11
             eyeR = 12
             eyeR2 = 13
