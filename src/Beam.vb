@@ -227,7 +227,7 @@ Public Class Beam
             End If
         Next intItem
 
-        objUIForm.SetFieldValue(1, dblLength)
+        objUIForm.SetFieldValue(FIELD_LENGTH, dblLength)
 
         ' These are the values loaded from the shape, recorded before the dialog opens and can
         ' change them.
@@ -257,30 +257,30 @@ Public Class Beam
 		Dim objUtils As New ICAOCommon.UnitUtils
 		Dim objVariable As Object
 		Dim objComponent As Object
-		Dim intDynamicType As Integer
+		Dim intBeamVersion As Integer
 		
 		' Type 34 is the dynamic object component. If the shape has none, every field keeps its
 		' previous value and objBeam is not set.
 		If objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).count <> 0 Then
 			objBeam = objShape
 			objVariable = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Item(1)
-			intDynamicType = objVariable.Variable(1, 0S).Value
+			intBeamVersion = objVariable.Variable(1, VAR_BEAM_VERSION).Value
 			
-			' A flag below 2 means the stored length is in millimetres; 2 or more means feet.
+			' Versions before BEAM_VERSION_31 stored the length in millimetres, later ones in feet.
 			' Either way the length is held here in metres.
-			If intDynamicType < 2 Then
-                dblLength = objUtils.ConvertUnits(objPage, objVariable.Variable(1, 3S).Value, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_MILLIMETER, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
-            ElseIf intDynamicType >= 2 Then
-                dblLength = objUtils.ConvertUnits(objPage, objVariable.Variable(1, 3S).Value, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_FOOT, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
+			If intBeamVersion < BEAM_VERSION_31 Then
+                dblLength = objUtils.ConvertUnits(objPage, objVariable.Variable(1, VAR_BEAM_LENGTH).Value, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_MILLIMETER, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
+            ElseIf intBeamVersion >= BEAM_VERSION_31 Then
+                dblLength = objUtils.ConvertUnits(objPage, objVariable.Variable(1, VAR_BEAM_LENGTH).Value, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_FOOT, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
             End If
-            intBeamType = objVariable.Variable(1, 1S).Value
-            intShapeType = objVariable.Variable(1, 2S).Value
+            intBeamType = objVariable.Variable(1, VAR_BEAM_TYPE).Value
+            intShapeType = objVariable.Variable(1, VAR_BEAM_SHAPETYPE).Value
 
-            dblDesignation(1) = objVariable.Variable(1, 4S).Value
-            dblDesignation(2) = objVariable.Variable(1, 5S).Value
-            dblDesignation(3) = objVariable.Variable(1, 6S).Value
-            dblDesignation(4) = objVariable.Variable(1, 7S).Value
-            dblDesignation(5) = objVariable.Variable(1, 8S).Value
+            dblDesignation(1) = objVariable.Variable(1, VAR_BEAM_DESIGNATION1).Value
+            dblDesignation(2) = objVariable.Variable(1, VAR_BEAM_DESIGNATION2).Value
+            dblDesignation(3) = objVariable.Variable(1, VAR_BEAM_DESIGNATION3).Value
+            dblDesignation(4) = objVariable.Variable(1, VAR_BEAM_DESIGNATION4).Value
+            dblDesignation(5) = objVariable.Variable(1, VAR_BEAM_DESIGNATION5).Value
 
             ' Type 4 is the position-and-anchor component. Variables 1 to 3 give the position and
             ' 4 to 7 the rotation axis and angle.
@@ -309,21 +309,22 @@ Public Class Beam
             objVariable = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Item(1)
         End If
 
-        ' Always writes 2, so any beam saved here is read back by GetBeamData as a length in feet.
-        objVariable.Variable(1, 0S).Value = 2S
+        ' Always writes BEAM_VERSION, so any beam saved here is read back by GetBeamData as a length
+        ' in feet.
+        objVariable.Variable(1, VAR_BEAM_VERSION).Value = BEAM_VERSION
         ' The enum is stored as a whole number so it can be read back into intBeamType.
-        objVariable.Variable(1, 1S).Value = Int(CDbl(intBeamType))
-        objVariable.Variable(1, 2S).Value = intShapeType
+        objVariable.Variable(1, VAR_BEAM_TYPE).Value = Int(CDbl(intBeamType))
+        objVariable.Variable(1, VAR_BEAM_SHAPETYPE).Value = intShapeType
 
         ' The length slot is bound to the shape's sizebox height by an expression rather than
         ' given a value, so resizing the shape changes the stored length.
-        objVariable.Variable(1, 3S).Expression = "Shape1\Sizebox\Height"
+        objVariable.Variable(1, VAR_BEAM_LENGTH).Expression = "Shape1\Sizebox\Height"
 
-        objVariable.Variable(1, 4S).Value = dblDesignation(1)
-        objVariable.Variable(1, 5S).Value = dblDesignation(2)
-        objVariable.Variable(1, 6S).Value = dblDesignation(3)
-        objVariable.Variable(1, 7S).Value = dblDesignation(4)
-        objVariable.Variable(1, 8S).Value = dblDesignation(5)
+        objVariable.Variable(1, VAR_BEAM_DESIGNATION1).Value = dblDesignation(1)
+        objVariable.Variable(1, VAR_BEAM_DESIGNATION2).Value = dblDesignation(2)
+        objVariable.Variable(1, VAR_BEAM_DESIGNATION3).Value = dblDesignation(3)
+        objVariable.Variable(1, VAR_BEAM_DESIGNATION4).Value = dblDesignation(4)
+        objVariable.Variable(1, VAR_BEAM_DESIGNATION5).Value = dblDesignation(5)
     End Sub
 
     ' Clean up ojects used by this class and force .NET to free up memory

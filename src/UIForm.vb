@@ -40,8 +40,8 @@ Friend Class UIForm
 #Region "[ METHODS ]"
 
     ''' <summary>
-    ''' Field 1, named "L", is bound to txtLength. Every other place in this form refers to the
-    ''' length by the ID 1.
+    ''' Field FIELD_LENGTH, named "L", is bound to txtLength. Every other place in this form refers
+    ''' to the length by that ID.
     ''' </summary>
     Sub InitializeServer()
 
@@ -52,15 +52,15 @@ Friend Class UIForm
         m_cExpressionServer.Precision = objPage.Application.DialogPrecision
 
         ' Add fields to the server
-        m_cExpressionServer.AddField(txtLength, 1, "L")
+        m_cExpressionServer.AddField(txtLength, FIELD_LENGTH, "L")
 
         ' Initialize fields to some resonable values
-        m_cExpressionServer.FieldValue(1) = 5#
+        m_cExpressionServer.FieldValue(FIELD_LENGTH) = 5#
 
     End Sub
 
     ''' <summary>
-    ''' UserID is the ID given to AddField. 1 is the only field registered here.
+    ''' UserID is the ID given to AddField. FIELD_LENGTH is the only field registered here.
     ''' </summary>
     Public Overloads Function GetFieldValue(ByRef UserID As Integer) As Double
 
@@ -181,7 +181,7 @@ Friend Class UIForm
         On Error Resume Next
 
         ' ValidateChildren raises txtLength_Validating, so the length expression is evaluated before
-        ' FieldValue(1) is read below. It returns False when the length is refused.
+        ' FieldValue(FIELD_LENGTH) is read below. It returns False when the length is refused.
         Dim bValid As Boolean = Me.ValidateChildren()
 
         If bValid And Err.Number = 0 Then
@@ -193,7 +193,7 @@ Friend Class UIForm
                 ' instead of being rebuilt.
                 If intOldBeamType = objStandard.BeamType AndAlso intOldShapeType = objStandard.ShapeType AndAlso strOldDesignation = objStandard.DesignationString Then
 
-                    If dblOldLength <> m_cExpressionServer.FieldValue(1) Then
+                    If dblOldLength <> m_cExpressionServer.FieldValue(FIELD_LENGTH) Then
 
                         ' layout length is different
                         sDisplay = My.Resources.IDS_SB_CHANGING_LENGTH
@@ -212,7 +212,7 @@ Friend Class UIForm
                         objCustomProperty = objShape02.Components(EyeShapeComponentTypes.eyeCustomPropertyComponent).Item(1)
 
                         ' The length field and the custom variable both hold metres.
-                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(1), ICAOCommon.UnitUtils.ICUnit.icMeter, ICAOCommon.UnitUtils.ICUnit.icMeter)
+                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(FIELD_LENGTH), ICAOCommon.UnitUtils.ICUnit.icMeter, ICAOCommon.UnitUtils.ICUnit.icMeter)
 
                         objCustomProperty.Variable(EyeSolidComponentVariables.eyeCustomVariable1).Value = fltOut
                         objShape02.Update()
@@ -347,7 +347,7 @@ Friend Class UIForm
         ' Determine if the value is syntaxically correct
         Select Case UserID
 
-            Case 1 ' Length must be greater than zero
+            Case FIELD_LENGTH ' Length must be greater than zero
                 If (Value <= 0#) Then
                     MessageBox.Show(My.Resources.IDS_MB_EXPRESSION_ERROR_LENGTH, My.Resources.IDS_MB_EXPRESSION_ERROR_TITLE, _
                     MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -463,7 +463,7 @@ Friend Class UIForm
 
             m_imageNumber = 0
             cPosition.BeamType = BeamStandards.BeamTypes.eyeW
-            objStandard.BeamType = 1
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeW
             ' All three subtypes are cleared before subtype 1 is checked. This way the Checked =
             ' True below always raises CheckedChanged, even if subtype 1 was already checked for
             ' the previous family. Without it, the combo box would keep the previous family's
@@ -494,7 +494,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 1
             cPosition.BeamType = BeamStandards.BeamTypes.eyeS
-            objStandard.BeamType = 2
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeS
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -517,7 +517,7 @@ Friend Class UIForm
             ' only in BeamType and cPosition.BeamType.
             m_imageNumber = 0
             cPosition.BeamType = BeamStandards.BeamTypes.eyeHP
-            objStandard.BeamType = 3
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeHP
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -537,7 +537,7 @@ Friend Class UIForm
             optSpecificType2.text = My.Resources.IDS_DG_OPT_CHANNELS_MISC_CAPTION
             m_imageNumber = 2
             cPosition.BeamType = BeamStandards.BeamTypes.eyeChannel
-            objStandard.BeamType = 4
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeChannel
             optSpecificType1.Checked = False
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
@@ -559,7 +559,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 3
             cPosition.BeamType = BeamStandards.BeamTypes.eyeComboWShape
-            objStandard.BeamType = 5
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeComboWShape
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -580,7 +580,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 4
             cPosition.BeamType = BeamStandards.BeamTypes.eyeComboSShape
-            objStandard.BeamType = 6
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeComboSShape
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -602,7 +602,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 5
             cPosition.BeamType = BeamStandards.BeamTypes.eyeComboTwoChannels
-            objStandard.BeamType = 7
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeComboTwoChannels
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -624,7 +624,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 6
             cPosition.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleL
-            objStandard.BeamType = 8
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleL
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -646,7 +646,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 7
             cPosition.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleS
-            objStandard.BeamType = 9
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeComboChannelAngleS
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -666,7 +666,7 @@ Friend Class UIForm
             optSpecificType2.text = My.Resources.IDS_DG_OPT_WMTEES_MSHAPES_CAPTION
             m_imageNumber = 8
             cPosition.BeamType = BeamStandards.BeamTypes.eyeWT
-            objStandard.BeamType = 10
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeWT
 
             optSpecificType1.Checked = False
             optSpecificType2.Checked = False
@@ -690,7 +690,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 9
             cPosition.BeamType = BeamStandards.BeamTypes.eyeST
-            objStandard.BeamType = 11
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeST
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -711,7 +711,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 10
             cPosition.BeamType = BeamStandards.BeamTypes.eyeL
-            objStandard.BeamType = 12
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeL
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -733,7 +733,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 11
             cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLEqual
-            objStandard.BeamType = 13
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeDoubleLEqual
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -755,7 +755,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 12
             cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLLongLeg
-            objStandard.BeamType = 14
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeDoubleLLongLeg
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -777,7 +777,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 13
             cPosition.BeamType = BeamStandards.BeamTypes.eyeDoubleLShortLeg
-            objStandard.BeamType = 15
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeDoubleLShortLeg
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -800,7 +800,7 @@ Friend Class UIForm
             optSpecificType3.text = My.Resources.IDS_DG_OPT_PIPE_DOUBLEEXTRA_CAPTION
             m_imageNumber = 14
             cPosition.BeamType = BeamStandards.BeamTypes.eyePipe
-            objStandard.BeamType = 16
+            objStandard.BeamType = BeamStandards.BeamTypes.eyePipe
             optSpecificType1.Checked = False
             optSpecificType2.Checked = False
             optSpecificType3.Checked = False
@@ -823,7 +823,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 15
             cPosition.BeamType = BeamStandards.BeamTypes.eyeSquareTubing
-            objStandard.BeamType = 17
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeSquareTubing
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -845,7 +845,7 @@ Friend Class UIForm
             optSpecificType3.Checked = False
             m_imageNumber = 16
             cPosition.BeamType = BeamStandards.BeamTypes.eyeRectangularTubing
-            objStandard.BeamType = 18
+            objStandard.BeamType = BeamStandards.BeamTypes.eyeRectangularTubing
             objStandard.ShapeType = 0
             objStandard.SetDimensionsTable()
             FillComboBox(objStandard)
@@ -859,7 +859,7 @@ Friend Class UIForm
 
         ' This is a patch to initialized the expression server properly. There
         ' is some kind of bug in this which forces me to do this
-        m_cExpressionServer.OnFieldGotFocus(1)
+        m_cExpressionServer.OnFieldGotFocus(FIELD_LENGTH)
 
         ' Set the help text on the status bar
         sDisplay = My.Resources.IDS_DG_TXT_LENGTH_STATUSBAR
@@ -1026,7 +1026,7 @@ Friend Class UIForm
         Dim bCancel As Boolean
         ' The form may be validated again after it closed and dropped the server.
         If m_cExpressionServer Is Nothing Then Return
-        m_cExpressionServer.EvaluateField(1, bCancel, False)
+        m_cExpressionServer.EvaluateField(FIELD_LENGTH, bCancel, False)
         Cancel = Not bCancel
         eventArgs.Cancel = Cancel
     End Sub
