@@ -953,11 +953,11 @@ Module BeamMod
         objComponent = CreateChannel(objParent, objStandard, dblLength, dblComboDepth, dblComboWebThickness, dblComboFlangeWidth, dblComboFlangeThickness, dblComboGrip, dblComboFilletRadius)
         Dim objPosition As New ICAOCommon.ICPosition
         objPosition.Shape = objComponent
-        ' Table values are in inches, while the Shift offsets are given in cuMetersEx, hence the
+        ' Table values are in inches, while the Shift offsets are given in metres, hence the
         ' conversion. D/2 + combo web/2 puts the channel web's centre line half a web thickness
         ' above the W's top face at y = D/2, so the web rests on the flange. Example: depth 12 and
         ' web 0.3 give 6.15 in before conversion.
-        dblDimension = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition.Shift(0, dblDimension, 0, False)
         ' The quarter turn about axis 3 lays the channel web horizontal, across the top of the W.
         objPosition.Rotate(3, -PI / 2)
@@ -989,7 +989,7 @@ Module BeamMod
         Dim objPosition As New ICAOCommon.ICPosition
         objPosition.Shape = objComponent
         ' Uses the same cap offset as the combo W, so the channel web sits on the S's top face.
-        dblDimension = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition.Shift(0, dblDimension, 0, False)
         objPosition.Rotate(3, -PI / 2)
     End Sub
@@ -1027,11 +1027,11 @@ Module BeamMod
         objComponent2 = CreateChannel(objParent, objStandard, dblLength, dblComboDepth, dblComboWebThickness, dblComboFlangeWidth, dblComboFlangeThickness, dblComboGrip, dblComboFilletRadius)
         Dim objPosition2 As New ICAOCommon.ICPosition
         objPosition2.Shape = objComponent2
-        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (dblDepth / 2 + dblComboWebThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         ' An X offset of -(main web + main fillet radius) moves the cap toward the main channel's
         ' flange side. For example, web 0.4 and radius 0.3 give -0.7 in. The Y offset is the same
         ' D/2 + cap web/2 used by the other caps.
-        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, -(dblWebThickness + dblFilletRadius), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, -(dblWebThickness + dblFilletRadius), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         ' Shift takes X first, so dblDimension2 is the X offset here.
         objPosition2.Shift(dblDimension2, dblDimension1, 0, False)
         objPosition2.Rotate(3, -PI / 2)
@@ -1070,8 +1070,8 @@ Module BeamMod
         ' puts the square against the back of the channel web. y = -D/2 + t/2 puts its lower face
         ' level with the channel bottom. Example: depth 10, web 0.5 and t 0.375 give x = -0.4375
         ' and y = -4.8125.
-        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (-dblDepth / 2 + dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
-        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, (-dblWebThickness / 2 - dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (-dblDepth / 2 + dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
+        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, (-dblWebThickness / 2 - dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition.Shift(dblDimension2, dblDimension1, 0, False)
         objPosition.Rotate(3, PI / 2)
     End Sub
@@ -1109,16 +1109,16 @@ Module BeamMod
         objPosition2.Shape = objComponent2
         ' The 0.5 cm is converted to inches, not metres, because it is subtracted from inch table
         ' values before the final conversion. 0.5 cm is about 0.19685 in.
-        dblDimension3 = objUnitsUtils.ConvertUnits(objPage, 0.5, ICAOCommon.UnitUtils.ICUnit.cuCentimeters, ICAOCommon.UnitUtils.ICUnit.cuInches)
+        dblDimension3 = objUnitsUtils.ConvertUnits(objPage, 0.5, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_CENTIMETER, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH)
         ' Here dblDimension2 is the Y offset and dblDimension1 the X offset, the reverse of
         ' CreateComboAngleChannelLong. y = -D/2 - t/2 puts the corner square directly under the
         ' channel bottom.
-        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, (-dblDepth / 2 - dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension2 = objUnitsUtils.ConvertUnits(objPage, (-dblDepth / 2 - dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         ' Once the quarter turn carries the dblHeight leg along +X, its tip reaches the corner
         ' centre + H - t/2, which is 0.5 cm short of the web face at dblWebThickness/2. Example:
         ' web 0.5, height 3 and t 0.25 give x = 0.25 - 0.19685 - 3 + 0.125 = -2.82185, with the
         ' tip at 0.05315.
-        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (dblWebThickness / 2 - dblDimension3 - dblHeight + dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension1 = objUnitsUtils.ConvertUnits(objPage, (dblWebThickness / 2 - dblDimension3 - dblHeight + dblThickness / 2), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition2.Shift(dblDimension1, dblDimension2, 0, False)
         objPosition2.Rotate(3, -PI / 2)
     End Sub
@@ -1329,14 +1329,14 @@ Module BeamMod
         objPosition1.Shape = objComponent1
         ' Corner centres at +t and -t, each with half-width t/2, leave a gap of exactly t between
         ' the angles. For example, t 0.25 puts the facing sides at ±0.125.
-        dblDimension = objUnitsUtils.ConvertUnits(objPage, dblThickness, ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension = objUnitsUtils.ConvertUnits(objPage, dblThickness, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition1.Shift(dblDimension, 0, 0, False)
         objPosition1.Rotate(3, -PI / 2)
 
         objComponent2 = CreateAngle(objParent, objStandard, dblLength, dblHeight, dblWidth, dblThickness, dblFilletRadius)
         Dim objPosition2 As New ICAOCommon.ICPosition
         objPosition2.Shape = objComponent2
-        dblDimension = objUnitsUtils.ConvertUnits(objPage, -dblThickness, ICAOCommon.UnitUtils.ICUnit.cuInches, ICAOCommon.UnitUtils.ICUnit.cuMetersEx)
+        dblDimension = objUnitsUtils.ConvertUnits(objPage, -dblThickness, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_INCH, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
         objPosition2.Shift(dblDimension, 0, 0, False)
         ' The half turn points both legs of the second angle toward -X and -Y, mirroring the first
         ' angle.

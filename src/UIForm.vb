@@ -212,7 +212,7 @@ Friend Class UIForm
                         objCustomProperty = objShape02.Components(EyeShapeComponentTypes.eyeCustomPropertyComponent).Item(1)
 
                         ' The length field and the custom variable both hold metres.
-                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(FIELD_LENGTH), ICAOCommon.UnitUtils.ICUnit.icMeter, ICAOCommon.UnitUtils.ICUnit.icMeter)
+                        fltOut = UnitUtils.ConvertUnits(objPage, m_cExpressionServer.FieldValue(FIELD_LENGTH), ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER, ICAOCommon.UnitUtils.ICUnit.IC_UNIT_METER)
 
                         objCustomProperty.Variable(EyeSolidComponentVariables.eyeCustomVariable1).Value = fltOut
                         objShape02.Update()

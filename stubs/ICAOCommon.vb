@@ -33,24 +33,21 @@ Namespace ICAOCommon
     Public Class UnitUtils
         Public Enum ICUnit
             IC_UNIT_METER = 1
-            cuMetersEx = IC_UNIT_METER
-            icMeter = IC_UNIT_METER
-            cuCentimeters = 2
-            icCentimeter = cuCentimeters
+            IC_UNIT_CENTIMETER = 2
             IC_UNIT_MILLIMETER = 3
             IC_UNIT_FOOT = 4
-            cuInches = 5
+            IC_UNIT_INCH = 5
         End Enum
 
         Private Shared Function MetresPer(ByVal intUnit As ICUnit) As Double
             Select Case intUnit
-                Case ICUnit.cuCentimeters
+                Case ICUnit.IC_UNIT_CENTIMETER
                     Return 0.01
                 Case ICUnit.IC_UNIT_MILLIMETER
                     Return 0.001
                 Case ICUnit.IC_UNIT_FOOT
                     Return 0.3048
-                Case ICUnit.cuInches
+                Case ICUnit.IC_UNIT_INCH
                     Return 0.0254
                 Case Else
                     Return 1.0
