@@ -64,12 +64,8 @@ Friend Class UIForm
     ''' </summary>
     Public Overloads Function GetFieldValue(ByRef UserID As Integer) As Double
 
-        Dim dblReturn As Double
-
         ' Get the value from the expression server
-        dblReturn = m_cExpressionServer.FieldValue(UserID)
-
-        GetFieldValue = dblReturn
+        GetFieldValue = m_cExpressionServer.FieldValue(UserID)
 
     End Function
 
@@ -1018,17 +1014,15 @@ Friend Class UIForm
     End Sub
 
     ''' <summary>
-    ''' Any Cancel already set is discarded, and the result of EvaluateField alone decides it. The
-    ''' flag is inverted: when bCancel comes back False, Cancel is set and focus stays in txtLength.
+    ''' Any Cancel already set is discarded, and the result of EvaluateField alone decides it: when
+    ''' bAccepted comes back False, Cancel is set and focus stays in txtLength.
     ''' </summary>
     Private Sub txtLength_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtLength.Validating
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim bCancel As Boolean
+        Dim bAccepted As Boolean
         ' The form may be validated again after it closed and dropped the server.
         If m_cExpressionServer Is Nothing Then Return
-        m_cExpressionServer.EvaluateField(FIELD_LENGTH, bCancel, False)
-        Cancel = Not bCancel
-        eventArgs.Cancel = Cancel
+        m_cExpressionServer.EvaluateField(FIELD_LENGTH, bAccepted, False)
+        eventArgs.Cancel = Not bAccepted
     End Sub
 
 #End Region
