@@ -102,8 +102,8 @@ Friend Class TextPosition
 
                     End Select
 
-                ' These values are identical to eyeW, so changing one table does not update the
-                ' other.
+                ' These values are identical to eyeW, so changing one table does not update
+                ' the other.
                 Case Is = BeamTypes.eyeHP
                     Select Case m_lngBeamDimension
                         Case Is = BeamDimensionTypes.eyeH1
